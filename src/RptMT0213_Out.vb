@@ -631,7 +631,7 @@ Public Class RptMT0213_Out
                             lbl1Kara.Visible = True
                             lbl1To.Visible = True
 
-                            If gudt項目Data(1).mintKey = 1 _
+                            If gudt項目Data(j).mintKey = 1 _
                             Or gudt項目Data(j).mintKey = 26 _
                             Or gudt項目Data(j).mintKey = 27 _
                             Or gudt項目Data(j).mintKey = 28 Then
