@@ -1109,10 +1109,6 @@ Public Class RptMT0213_Out
 
         Next
 
-        ' Runs after the loop, so lbl1To always ends up with the unformatted gPara基本(3).lngTo and
-        ' loses whatever slot 1 set. The loop still decides whether lbl1To is visible.
-        lbl1To.Text = gPara基本(3).lngTo
-
         'ラジオボタン
 
         For i = 1 To 2

@@ -85,9 +85,9 @@ Public Class RptMT0213_OutTest
     <Fact>
     Public Sub 検索条件_オプション_見出し()
         sub準備_二店舗()
-        gudt項目Data(3) = New udt項目 With {.mintKey = 3, .mintFlag = 1, .mintIndex = 1, .mintToTxtFlag = 1, .mstrName = "店舗"}
+        gudt項目Data(3) = New udt項目 With {.mintKey = 3, .mintFlag = 1, .mintIndex = 3, .mintToTxtFlag = 1, .mstrName = "店舗"}
         gPara基本(3) = New udtPara基本 With {.lngFrom = 101, .lngTo = 102}
-        gudt項目Data(1) = New udt項目 With {.mintKey = 1, .mintFlag = 1, .mintIndex = 3, .mintToTxtFlag = 1, .mstrName = "*納品日*"}
+        gudt項目Data(1) = New udt項目 With {.mintKey = 1, .mintFlag = 1, .mintIndex = 1, .mintToTxtFlag = 1, .mstrName = "*納品日*"}
         gPara基本(1) = New udtPara基本 With {.lngFrom = 20261201, .lngTo = 20261215}
         ' 項目 5 は項目 2（時刻、To なし）を指す。
         gudt項目Data(2) = New udt項目 With {.mintKey = 2, .mintFlag = 1, .mstrName = "時刻"}
@@ -106,7 +106,7 @@ Public Class RptMT0213_OutTest
 
         Dim lst As List(Of String) = rpt.Document.Pages(0).Lines
         Assert.EndsWith(" | 頁中 | 頁 | H15 | H30 | H18", lst(0))
-        Assert.Equal("店舗 | 101 | 本店 | H1 | H4 | H14 | 店舗 | 納品日 | 時刻 | ～ | ～ | 101 | 102 | 2026/12/01 | 2026/12/15 | 09:30 | 区分  合計 | 順序  コード順", lst(1))
+        Assert.Equal("店舗 | 101 | 本店 | H1 | H4 | H14 | 納品日 | 店舗 | 時刻 | ～ | ～ | 2026/12/01 | 2026/12/15 | 101 | 102 | 09:30 | 区分  合計 | 順序  コード順", lst(1))
     End Sub
 
     <Fact>
