@@ -379,7 +379,7 @@ Public Class RptMT0213_Out
     ''' Called once per row. It hands gdtbMain row mintI to the report through the bound fields, or
     ''' sets EOF when no rows are left.
     ''' </summary>
-    Private Sub RptMt0213_Out2_FetchData(ByVal sender As Object, ByVal eArgs As DataDynamics.ActiveReports.ActiveReport.FetchEventArgs) _
+    Private Sub RptMt0213_Out_FetchData(ByVal sender As Object, ByVal eArgs As DataDynamics.ActiveReports.ActiveReport.FetchEventArgs) _
         Handles MyBase.FetchData
 
         Dim mintFIELD_CNT As Integer = gDBTableM.Columns.Count
