@@ -40,7 +40,6 @@ Module modExample
         gdtbMain.Rows.Add(101, 2001, 1, 20261201, 20261203, 1002, 4901234567900, 1, 500, 650, 540, 702, 5, 5)
         gdtbMain.Rows.Add(101, 2002, 2, 20261202, 20261204, 1003, 4909999999999, 2, 2000, 2600, 2160, 2808, 4, 6)
         gdtbMain.Rows.Add(102, 2001, 1, 20261205, 20261207, 1004, 4901234567894, 0, 1200, 1560, 1296, 1685, 12, 2)
-        gDBTableM = gdtbMain
 
         '検索条件：店舗（範囲）、納品日（範囲）、納品時刻（From のみ）
         gudt項目Data(3) = New udt項目 With {.mintKey = 3, .mintFlag = 1, .mintIndex = 1, .mintToTxtFlag = 1, .mstrName = "店舗"}

@@ -382,11 +382,6 @@ Public Class RptMT0213_Out
     Private Sub RptMt0213_Out_FetchData(ByVal sender As Object, ByVal eArgs As DataDynamics.ActiveReports.ActiveReport.FetchEventArgs) _
         Handles MyBase.FetchData
 
-        Dim mintFIELD_CNT As Integer = gDBTableM.Columns.Count
-        Dim mlngKEY1(0) As Object
-        Dim mlngKEY2(0) As Object
-        Dim mintColumnCnt As Integer = 0
-
         ' Sets EOF once every row has been fetched. An empty gdtbMain ends the report on the first
         ' call with no detail lines.
         If mintI > mintDitailMax - 1 Then
@@ -395,8 +390,6 @@ Public Class RptMT0213_Out
         End If
 
         Dim mrowM_row As DataRow
-        Dim intTmp As Integer = 0
-        Dim intRbnFlag As Integer = gintRbnFlag
 
         ' Rows are taken in the table's own order; nothing here sorts them.
         mrowM_row = gdtbMain.Rows(mintI)
@@ -432,7 +425,6 @@ Public Class RptMT0213_Out
     Private Sub sub明細(ByVal Row_M As DataRow)
         Dim KEKOSU As Integer
         Dim KEDKEI As Integer
-        Dim mintROW_CNT As Integer = 0
         Dim mlngKEY1(0) As Object
         Dim mlngKEY2(0) As Object
         Dim mblnRtn As Boolean

@@ -4,7 +4,6 @@
 Public Module modMT0213
 
     Public gdtbMain As DataTable        '印字データ
-    Public gDBTableM As DataTable       '読込んだメインテーブル（gdtbMain と同じ表）
     Public gdtbTenpo As DataTable       '店舗マスタ（主キー１列、NM）
     Public gdtbSiire As DataTable       '仕入先マスタ（主キー１列、NM）
 

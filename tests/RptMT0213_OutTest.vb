@@ -35,7 +35,6 @@ Public Class RptMT0213_OutTest
         For Each objRow As Object() In objRows
             gdtbMain.Rows.Add(objRow.Concat(New Object() {1, 20261201, 20261203}).ToArray)
         Next
-        gDBTableM = gdtbMain
     End Sub
 
     ''' <summary>二店舗、店舗 101 に仕入先二つ。税区分 0・1・2、マイナスの検収個数、未登録の店舗・仕入先・商品を含みます。</summary>
