@@ -466,13 +466,13 @@ Public Class RptMT0213_Out
         ' Example: KOSU 10 and SIKOSU 7 give 3. When SIKOSU is larger than KOSU the count is
         ' negative and prints with a minus sign. A fractional difference such as 2.5 rounds half
         ' to even to 2, and a DBNull in either column makes CDec throw.
-        KEKOSU = CInt(CStr(CDec(Row_M("KOSU")) - CDec(Row_M("SIKOSU"))))
+        KEKOSU = CInt(CDec(Row_M("KOSU")) - CDec(Row_M("SIKOSU")))
         Fields("KEKOSU").Value = Format(KEKOSU, "###,###,##0")     '検収個数
 
         ' Uses DKINS whatever TAXKUBN is, even for rows whose printed slip amount came from DKIN.
         ' Example: DKINS 120 and KEKOSU 3 give 360. CInt rounds a fractional product half to even,
         ' so 361.5 gives 362. A result beyond the Integer range throws OverflowException.
-        KEDKEI = CInt(CStr(CDec(Row_M("DKINS")) * KEKOSU))
+        KEDKEI = CInt(CDec(Row_M("DKINS")) * KEKOSU)
         Fields("KEDKEI").Value = Format(KEDKEI, "###,###,##0")    '検収金額
 
         ' CInt throws on a DBNull or non-numeric TENPO.
